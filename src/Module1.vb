@@ -142,10 +142,8 @@ Public Module Module1
     Sub SaveAppSetting()
 
         AppSet.LastSyncTime = Now
-        ' Session traffic is added only here, once per run. Totals are Integer bytes, so a sum
-        ' past 2,147,483,647 raises OverflowException before the file is written.
-        AppSet.FlowRate.ThisMonthFlowRate += WebSizeTotal
-        AppSet.FlowRate.TotalFlowRate += WebSizeTotal
+        ' Traffic is added to AppSet.FlowRate as it is read (frmMain.LoadServerTime), not here,
+        ' so saving more than once in a run counts each byte once.
         Try
             Dim bXmlSerializer As New XmlSerializer(GetType(stAppSetting))
 

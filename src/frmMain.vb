@@ -78,13 +78,13 @@ Public Class frmMain
             If ShowInfo Then lbInfo.Text = "正在获取服务器时间(" & Format(i / Times, "0.00%") & ")"
             ServerTime = LoadServerTime()
             If ServerTime.Year <= 1980 Then Return mLoadTime_return
-            If i >= AppSet.SyncTimesMin AndAlso Math.Abs(ServerTime.Subtract(last_Server).TotalMilliseconds) < 5000 Then Exit For
+            If i >= AppSet.SyncTimesMin AndAlso Math.Abs(ServerTime.Subtract(last_Server).TotalMilliseconds) < AppSet.SyncMistake Then Exit For
             last_Server = ServerTime
             System.Windows.Forms.Application.DoEvents()
         Next i
         ServerLocalTimeSubtract = Now.Subtract(ServerTime)
         TimeSynced = True
-        If ShowInfo Then lbInfo.Text = "成功(" & i.ToString & "次连接):" & ServerTime.ToString("yyyy-MM-dd HH:mm:ss")
+        If ShowInfo Then lbInfo.Text = "成功(" & Math.Min(i, Times).ToString & "次连接):" & ServerTime.ToString("yyyy-MM-dd HH:mm:ss")
         mLoadTime_return = True
         Return mLoadTime_return
     End Function
@@ -101,6 +101,7 @@ Public Class frmMain
         With HTTPGet
             .VarDefaultEncoding = Encoding.ASCII
             .VarConnectionTimeOut = AppSet.ConnectionTimeout * 1000
+            .VarProxy = AppSet.Proxy
             lngerror = System.Environment.TickCount()
             If AppSet.UseProxy Then .LoadWeb(TimeServerUrl) Else .LoadWebNoProxy(TimeServerUrl)
             lngerror = System.Environment.TickCount() - lngerror
@@ -131,6 +132,10 @@ Public Class frmMain
         End If
 
         WebSizeTotal += HTTPGet.VarWebTotalSize
+        ' Each read is counted here once. Totals are Integer bytes, so a sum past 2,147,483,647
+        ' raises OverflowException.
+        AppSet.FlowRate.ThisMonthFlowRate += HTTPGet.VarWebTotalSize
+        AppSet.FlowRate.TotalFlowRate += HTTPGet.VarWebTotalSize
 
         lbNetLenght.Text = "参考流量:" & FormatNumberUnit(HTTPGet.VarWebSize) & "/" & FormatNumberUnit(WebSizeTotal)
 
