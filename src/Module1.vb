@@ -67,9 +67,10 @@ Public Module Module1
         Try
 
             Dim bXmlSerializer As New XmlSerializer(GetType(stAppSetting))
-            Dim ReadFile As New StreamReader(AppPath & "\" & AppExeName & ".Setting.xml")
-            AppSet = bXmlSerializer.Deserialize(ReadFile)
-            ReadFile.Close()
+            Using ReadFile As New StreamReader(AppPath & "\" & AppExeName & ".Setting.xml")
+                AppSet = bXmlSerializer.Deserialize(ReadFile)
+                ReadFile.Close()
+            End Using
         Catch ex As Exception
             AppSet = New stAppSetting
 

@@ -137,14 +137,16 @@ Public Class cLW_MobileGetWeb
             req.ContentLength = mPostData.Length
             req.GetRequestStream.Write(mPostData, 0, mPostData.Length)
             req.GetRequestStream.Flush()
+            req.GetRequestStream.Close()
 
             ' A byte order mark in the response overrides mDefaultEncoding. The charset header is
             ' not consulted.
-            Dim sr As New StreamReader(req.GetResponse.GetResponseStream(), mDefaultEncoding, True)
-            ' Only this one entity is decoded, so links copied from the source keep working query
-            ' strings.
-            WebSource = Replace(sr.ReadToEnd, "&amp;", "&") ' 读取返回数据
-            sr.Close()
+            Using sr As New StreamReader(req.GetResponse.GetResponseStream(), mDefaultEncoding, True)
+                ' Only this one entity is decoded, so links copied from the source keep working query
+                ' strings.
+                WebSource = Replace(sr.ReadToEnd, "&amp;", "&") ' 读取返回数据
+                sr.Close()
+            End Using
             GetWebError = False
         Catch ex As Exception
             WebSource = ""
@@ -162,16 +164,17 @@ Public Class cLW_MobileGetWeb
             ' GET here always goes through mProxy. LoadWebNoProxy is the direct route.
             req.Proxy = New WebProxy(mProxy)
 
-            Dim res As HttpWebResponse = CType(req.GetResponse(), HttpWebResponse)
+            Using res As HttpWebResponse = CType(req.GetResponse(), HttpWebResponse)
 
-            '开始从源读取文件
-            Dim st As Stream = res.GetResponseStream
-            st = res.GetResponseStream
-            Dim sr As New StreamReader(st, mDefaultEncoding, True)
-            WebSource = Replace(sr.ReadToEnd, "&amp;", "&")
-            sr.Close()
-            '读取完成
-            res.Close()
+                '开始从源读取文件
+                Dim st As Stream = res.GetResponseStream
+                st = res.GetResponseStream
+                Dim sr As New StreamReader(st, mDefaultEncoding, True)
+                WebSource = Replace(sr.ReadToEnd, "&amp;", "&")
+                sr.Close()
+                '读取完成
+                res.Close()
+            End Using
             GetWebError = False
         Catch ex As Exception
             WebSource = ""
@@ -186,16 +189,17 @@ Public Class cLW_MobileGetWeb
         Try
             Dim req As HttpWebRequest = CType(WebRequest.Create(CStr(URL)), HttpWebRequest)
             req.Timeout = giConnectionTimeOut
-            Dim res As HttpWebResponse = CType(req.GetResponse(), HttpWebResponse)
+            Using res As HttpWebResponse = CType(req.GetResponse(), HttpWebResponse)
 
-            '开始从源读取文件
-            Dim st As Stream = res.GetResponseStream
-            st = res.GetResponseStream
-            Dim sr As New StreamReader(st, mDefaultEncoding, True)
-            WebSource = Replace(sr.ReadToEnd, "&amp;", "&")
-            sr.Close()
-            '读取完成
-            res.Close()
+                '开始从源读取文件
+                Dim st As Stream = res.GetResponseStream
+                st = res.GetResponseStream
+                Dim sr As New StreamReader(st, mDefaultEncoding, True)
+                WebSource = Replace(sr.ReadToEnd, "&amp;", "&")
+                sr.Close()
+                '读取完成
+                res.Close()
+            End Using
             GetWebError = False
         Catch ex As Exception
             WebSource = ""
@@ -246,8 +250,8 @@ Public Class cLW_MobileGetWeb
     End Sub
 
     Private Sub mFormatURL(ByRef URL As String)
-        If URL.Length > 7 Then
-            If URL.Substring(0, 7).ToLower <> "http://" Then
+        If URL.Length > 0 Then
+            If Not URL.ToLower.StartsWith("http://") AndAlso Not URL.ToLower.StartsWith("https://") Then
                 If URL.Substring(0, 1) = "/" Then
                     mCurrentURL = mCurrentURL.Substring(0, mCurrentURL.IndexOf("/", 7)) & URL
                 Else
@@ -264,8 +268,8 @@ Public Class cLW_MobileGetWeb
     ''' links and for RefreshWeb.
     ''' </summary>
     Public Function FormatURL(ByRef URL As String) As String
-        If URL.Length > 7 Then
-            If URL.Substring(0, 7).ToLower <> "http://" Then
+        If URL.Length > 0 Then
+            If Not URL.ToLower.StartsWith("http://") AndAlso Not URL.ToLower.StartsWith("https://") Then
                 If URL.Substring(0, 1) = "/" Then
                     mCurrentURL = mCurrentURL.Substring(0, mCurrentURL.IndexOf("/", 7)) & URL
                 Else
@@ -319,7 +323,7 @@ Public Class cLW_MobileGetWeb
         Dim iNumberNo As Integer
         ' The tag numbers are 1-based, so "[2:…]" selects masMURL(1).
         iNumberNo = CInt(sNumber) - 1
-        If iNumberNo < 0 OrElse iNumberNo > masMURL.Length Then
+        If iNumberNo < 0 OrElse iNumberNo >= masMURL.Length Then
             Return URLWebTextNo
         End If
 

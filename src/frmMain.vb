@@ -49,12 +49,14 @@ Public Class frmMain
     Public Sub Sync()
         Today = Now.Subtract(ServerLocalTimeSubtract)
         TimeOfDay = Now.Subtract(ServerLocalTimeSubtract)
+        ' The clock now carries the offset; a failed check below leaves it at zero.
+        ServerLocalTimeSubtract = TimeSpan.Zero
         AppSet.LastSyncTime = Now
         lbInfo.Text = "正在检测时间..."
         System.Windows.Forms.Application.DoEvents()
         LoadTime(1, False)
         SaveAppSetting()
-        lbInfo.Text = "检测成功:" & ServerTime.ToString("yyyy-MM-dd HH:mm:ss")
+        If ServerTime.Year > 1980 Then lbInfo.Text = "检测成功:" & ServerTime.ToString("yyyy-MM-dd HH:mm:ss")
     End Sub
 
 
@@ -118,12 +120,17 @@ Public Class frmMain
             Return LoadServerTime_return
         End If
 
-        EndPos = InStr(StartPos + 11, HTTPGet.WebSource, "<h2>", CompareMethod.Text)
-        StartPos = InStr(EndPos + 4, HTTPGet.WebSource, " ", CompareMethod.Text)
-        EndPos = InStr(StartPos + 8, HTTPGet.WebSource, "<BR>", CompareMethod.Text)
-        StartTime_Code = Mid(HTTPGet.WebSource, StartPos + 1, EndPos - StartPos - 1).Replace(vbLf, "")
-        TimeArray = StartTime_Code.Split(" "c)
-        StartTime_Code = TimeArray(0).Substring(6, 4) & "-" & TimeArray(0).Substring(3, 2) & "-" & TimeArray(0).Substring(0, 2) & " " & TimeArray(1)
+        Try
+            EndPos = InStr(StartPos + 11, HTTPGet.WebSource, "<h2>", CompareMethod.Text)
+            StartPos = InStr(EndPos + 4, HTTPGet.WebSource, " ", CompareMethod.Text)
+            EndPos = InStr(StartPos + 8, HTTPGet.WebSource, "<BR>", CompareMethod.Text)
+            StartTime_Code = Mid(HTTPGet.WebSource, StartPos + 1, EndPos - StartPos - 1).Replace(vbLf, "")
+            TimeArray = StartTime_Code.Split(" "c)
+            StartTime_Code = TimeArray(0).Substring(6, 4) & "-" & TimeArray(0).Substring(3, 2) & "-" & TimeArray(0).Substring(0, 2) & " " & TimeArray(1)
+        Catch ex As Exception
+            ' A page without the later markers or in another date layout is not a date: E03.
+            StartTime_Code = ""
+        End Try
         If Not IsDate(StartTime_Code) Then
             lbInfo.Text = "获取服务器失败！(E03)"
         Else
@@ -159,6 +166,7 @@ Public Class frmMain
         Timer1.Enabled = State
         MenuItem1.Enabled = State
         MenuItem3.Enabled = State
+        MenuItem4.Enabled = State
     End Sub
 
     Private Sub MenuItem10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem10.Click

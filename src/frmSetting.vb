@@ -21,12 +21,13 @@ Public Class frmSetting
         ' as accepted.
         Me.DialogResult = Windows.Forms.DialogResult.OK
 
-        ' Each field falls back to a fixed value if it is not numeric or is below its floor. For
-        ' example, a timeout of "5" becomes "10", and an error of "2" becomes "3000".
-        If Not IsNumeric(txtConnectionTimeout.Text) OrElse txtConnectionTimeout.Text > Double.PositiveInfinity OrElse CInt(txtConnectionTimeout.Text) < 10 Then txtConnectionTimeout.Text = "10"
-        If Not IsNumeric(txtSyncTimes.Text) OrElse txtSyncTimes.Text > Double.PositiveInfinity OrElse CInt(txtSyncTimes.Text) < 1 Then txtSyncTimes.Text = "9"
-        If Not IsNumeric(txtSyncTimesMin.Text) OrElse txtSyncTimesMin.Text > Double.PositiveInfinity OrElse CInt(txtSyncTimesMin.Text) < 1 Then txtSyncTimesMin.Text = "1"
-        If Not IsNumeric(txtSyncMistake.Text) OrElse txtSyncMistake.Text > Double.PositiveInfinity OrElse CInt(txtSyncMistake.Text) < 3 Then txtSyncMistake.Text = "3000"
+        ' Each field falls back to a fixed value if it is not numeric, lies outside the Integer range
+        ' or is below its floor. For example, a timeout of "5" becomes "10", and an error of "2"
+        ' becomes "3000".
+        If Not IsNumeric(txtConnectionTimeout.Text) OrElse Math.Abs(CDbl(txtConnectionTimeout.Text)) > Integer.MaxValue OrElse CInt(txtConnectionTimeout.Text) < 10 Then txtConnectionTimeout.Text = "10"
+        If Not IsNumeric(txtSyncTimes.Text) OrElse Math.Abs(CDbl(txtSyncTimes.Text)) > Integer.MaxValue OrElse CInt(txtSyncTimes.Text) < 1 Then txtSyncTimes.Text = "9"
+        If Not IsNumeric(txtSyncTimesMin.Text) OrElse Math.Abs(CDbl(txtSyncTimesMin.Text)) > Integer.MaxValue OrElse CInt(txtSyncTimesMin.Text) < 1 Then txtSyncTimesMin.Text = "1"
+        If Not IsNumeric(txtSyncMistake.Text) OrElse Math.Abs(CDbl(txtSyncMistake.Text)) > Integer.MaxValue OrElse CInt(txtSyncMistake.Text) < 3 Then txtSyncMistake.Text = "3000"
         ' This runs after the fallbacks, so only a maximum of exactly 1 prompts. No is the default
         ' button.
         If CInt(txtSyncTimes.Text) < 2 AndAlso MsgBox("最大同步次数太小,继续吗?", MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2 Or MsgBoxStyle.YesNo) = MsgBoxResult.No Then

@@ -120,6 +120,7 @@ Public Class ProgramTests
     Public Sub Setting_OK_PutsBadFieldsBackToTheirFallbacks_AndSaves()
         NewSettings()
         AppSet.SyncMistake = 1234
+        AppSet.SyncTimesMin = 2
         Dim Setting As New frmSetting
         Dim Result As DialogResult = ShowDialogRunning(Setting, Sub()
                                                                     Assert.True(Setting.chkUseProxy.Checked)
@@ -128,6 +129,7 @@ Public Class ProgramTests
                                                                     Setting.txtConnectionTimeout.Text = ""
                                                                     Setting.txtSyncMistake.Text = "2"
                                                                     Setting.txtSyncTimes.Text = "6"
+                                                                    Setting.txtSyncTimesMin.Text = "99999999999"
                                                                     Setting.MenuItem2.PerformClick()
                                                                 End Sub)
         Assert.Equal(DialogResult.OK, Result)
@@ -135,6 +137,7 @@ Public Class ProgramTests
         Assert.Equal(10, Saved.ConnectionTimeout)
         Assert.Equal(3000, Saved.SyncMistake)
         Assert.Equal(6, Saved.SyncTimes)
+        Assert.Equal(1, Saved.SyncTimesMin)
     End Sub
 
     <Fact>

@@ -38,6 +38,19 @@ Public Class QueryTests
     End Sub
 
     <Fact>
+    Public Sub Query_OfAPageInAnotherLayout_ShowsE03()
+        Dim Marker As String = "<html><body>" & New String("-"c, 100) & "<img alt=""""><br>"
+        For Each Page As String In {Marker & "<p>no time here</p>", Marker & "<h2>Time: 15/12/26 08:00<BR></h2>"}
+            NewSettings()
+            AppSet.Proxy = PageProxy(Page)
+            AppSet.TryTimes = 1
+            Dim Main As frmMain = RunMain(Sub(m) m.MenuItem3.PerformClick())
+            Assert.Equal("获取服务器失败！(E03)", Main.lbInfo.Text)
+            Assert.Equal("-", Main.lbServerTime.Text)
+        Next
+    End Sub
+
+    <Fact>
     Public Sub OneClickSync_SetsTheClockToServerTime_ChecksAndSaves()
         NewSettings()
         Dim Output As New StringWriter, Standard As TextWriter = Console.Out

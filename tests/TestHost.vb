@@ -58,6 +58,26 @@ Friend Module TestHost
         Return "127.0.0.1:" & mServerPort
     End Function
 
+    ''' <summary>A proxy on a free port that answers every request with Page.</summary>
+    Friend Function PageProxy(ByVal Page As String) As String
+        Dim Listener As New TcpListener(IPAddress.Loopback, 0)
+        Listener.Start()
+        Dim Server As New Threading.Thread(Sub()
+                                               Do
+                                                   Using Client As TcpClient = Listener.AcceptTcpClient()
+                                                       Dim Reader As New StreamReader(Client.GetStream())
+                                                       Do While Reader.ReadLine() <> ""
+                                                       Loop
+                                                       Dim Data() As Byte = Text.Encoding.ASCII.GetBytes("HTTP/1.0 200 OK" & vbCrLf & vbCrLf & Page)
+                                                       Client.GetStream().Write(Data, 0, Data.Length)
+                                                   End Using
+                                               Loop
+                                           End Sub)
+        Server.IsBackground = True
+        Server.Start()
+        Return "127.0.0.1:" & CType(Listener.LocalEndpoint, IPEndPoint).Port
+    End Function
+
     Friend Function FreePort() As Integer
         Dim Listener As New TcpListener(IPAddress.Loopback, 0)
         Listener.Start()
