@@ -7,7 +7,7 @@ Public Class frmMain
     Private TimeSynced As Boolean
 
     'Form.Load
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         TimeSynced = False
         lbServerTime.Text = "-" : lbTimeSub.Text = "-"
         lbVer.Text = "V" & Reflection.Assembly.GetExecutingAssembly().GetName().Version.ToString()
@@ -71,15 +71,14 @@ Public Class frmMain
 
     Public Function mLoadTime(ByVal Times As Integer, Optional ByRef ShowInfo As Boolean = True) As Boolean
         Dim i As Integer
-        Dim tmp_Server As DateTime, last_Server As DateTime
-        Dim mLoadTime_return As Boolean = False
+        Dim last_Server As DateTime
         If ShowInfo Then lbInfo.Text = "正在获取服务器时间..."
         System.Windows.Forms.Application.DoEvents()
         last_Server = CDate("1980-1-1")
         For i = 1 To Times
             If ShowInfo Then lbInfo.Text = "正在获取服务器时间(" & Format(i / Times, "0.00%") & ")"
             ServerTime = LoadServerTime()
-            If ServerTime.Year <= 1980 Then Return mLoadTime_return
+            If ServerTime.Year <= 1980 Then Return False
             If i >= AppSet.SyncTimesMin AndAlso Math.Abs(ServerTime.Subtract(last_Server).TotalMilliseconds) < AppSet.SyncMistake Then Exit For
             last_Server = ServerTime
             System.Windows.Forms.Application.DoEvents()
@@ -87,8 +86,7 @@ Public Class frmMain
         ServerLocalTimeSubtract = Now.Subtract(ServerTime)
         TimeSynced = True
         If ShowInfo Then lbInfo.Text = "成功(" & Math.Min(i, Times).ToString & "次连接):" & ServerTime.ToString("yyyy-MM-dd HH:mm:ss")
-        mLoadTime_return = True
-        Return mLoadTime_return
+        Return True
     End Function
 
     Public Function LoadServerTime() As DateTime
