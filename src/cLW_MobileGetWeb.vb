@@ -158,7 +158,7 @@ Public Class cLW_MobileGetWeb
         ErrorInfo = ""
         GetWebError = True
         Try
-            Dim req As HttpWebRequest = CType(WebRequest.Create(CStr(URL)), HttpWebRequest)
+            Dim req As HttpWebRequest = CType(WebRequest.Create(URL), HttpWebRequest)
 
             req.Timeout = giConnectionTimeOut
             ' GET here always goes through mProxy. LoadWebNoProxy is the direct route.
@@ -167,9 +167,7 @@ Public Class cLW_MobileGetWeb
             Using res As HttpWebResponse = CType(req.GetResponse(), HttpWebResponse)
 
                 '开始从源读取文件
-                Dim st As Stream = res.GetResponseStream
-                st = res.GetResponseStream
-                Dim sr As New StreamReader(st, mDefaultEncoding, True)
+                Dim sr As New StreamReader(res.GetResponseStream, mDefaultEncoding, True)
                 WebSource = Replace(sr.ReadToEnd, "&amp;", "&")
                 sr.Close()
                 '读取完成
@@ -187,14 +185,12 @@ Public Class cLW_MobileGetWeb
         ErrorInfo = ""
         GetWebError = True
         Try
-            Dim req As HttpWebRequest = CType(WebRequest.Create(CStr(URL)), HttpWebRequest)
+            Dim req As HttpWebRequest = CType(WebRequest.Create(URL), HttpWebRequest)
             req.Timeout = giConnectionTimeOut
             Using res As HttpWebResponse = CType(req.GetResponse(), HttpWebResponse)
 
                 '开始从源读取文件
-                Dim st As Stream = res.GetResponseStream
-                st = res.GetResponseStream
-                Dim sr As New StreamReader(st, mDefaultEncoding, True)
+                Dim sr As New StreamReader(res.GetResponseStream, mDefaultEncoding, True)
                 WebSource = Replace(sr.ReadToEnd, "&amp;", "&")
                 sr.Close()
                 '读取完成
