@@ -5,7 +5,7 @@ Public Module Module1
     Public AppPath As String '应用程序当前目录
     Public AppExeName As String '应用程序EXE文件名
     Public SettingPath As String '配置参数XML文件
-    Public WebSizeTotal As Integer '在LauRdTime函数中，记录网络读取的数据量，单位是字节。
+    Public WebSizeTotal As Integer '在LoadServerTime函数中，记录网络读取的数据量，单位是字节。
 
     Public AppSet As stAppSetting
 
